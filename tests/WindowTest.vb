@@ -10,7 +10,7 @@ Public MustInherit Class WindowTest
     Private ReadOnly Windows As New List(Of MainWindow)
 
     Protected Sub New()
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\SINMx86", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\\SINMx86", False)
         Environment.SetEnvironmentVariable("SINMX86_WMI_ROOT", Root)
         Write("etc/os-release", "NAME=Test" & vbLf & "PRETTY_NAME=""Test  Linux [1]""")
         Write("proc/sys/kernel/osrelease", "6.1.0-test")
@@ -94,12 +94,28 @@ Public MustInherit Class WindowTest
         Return False
     End Function
 
+    ''' <summary>Clicks the button of the next message box that reads button; the list gets its caption.</summary>
+    Protected Shared Function Answer(ByVal button As String) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim b As Button = Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal) _
+                                   .SelectMany(Function(f) f.Controls.OfType(Of Button)()).FirstOrDefault(Function(c) c.Text = button)
+                               If b Is Nothing Then Return
+                               t.Dispose()
+                               shown.Add(b.FindForm().Text)
+                               b.PerformClick()
+                           End Sub
+        t.Start()
+        Return shown
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each w As MainWindow In Windows
+        For Each w As MainWindow In Windows.Where(Function(x) Not x.IsDisposed)
             w.CheckedNoQuitAsk = True
             w.Close()
         Next
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\SINMx86", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\\SINMx86", False)
         Directory.Delete(Root, True)
     End Sub
 End Class
