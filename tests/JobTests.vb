@@ -113,11 +113,14 @@ Public Class JobTests
     Public Sub J7_ReloadTheInterfaceList()
         Dim w As MainWindow = Open()
         w.cb_interface.SelectedIndex = 1
+        Tick(w, 6)
+        Assert.Equal("0 B/s", w.value_nic_download.Text)
         Counters(1000, 2000, vbLf & "wlan_1: 7 1 0 0 0 0 0 0 9 1 0 0 0 0 0 0")
         w.bt_int_reload.PerformClick()
         Assert.Equal({"eth0", "lo", "wlan1"}, w.cb_interface.Items.Cast(Of String)())
-        Assert.Equal(0, w.cb_interface.SelectedIndex)
-        Assert.True(w.TraffReset And w.GridReset)
+        Assert.Equal("eth0", w.cb_interface.Text)
+        Tick(w, 3)
+        Assert.Equal("Calculating...", w.value_nic_download.Text)
     End Sub
 
     <Fact>
