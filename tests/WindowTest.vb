@@ -10,6 +10,7 @@ Public MustInherit Class WindowTest
     Private ReadOnly Windows As New List(Of MainWindow)
 
     Protected Sub New()
+        ' The key's path as MainWindow writes it: Mono keeps one open key a path text.
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\\SINMx86", False)
         Environment.SetEnvironmentVariable("SINMX86_WMI_ROOT", Root)
         Write("etc/os-release", "NAME=Test" & vbLf & "PRETTY_NAME=""Test  Linux [1]""")
