@@ -376,9 +376,12 @@ Public Class MainWindow
     Private Function SetCPUClock()
         objPR = New ManagementObjectSearcher("SELECT CurrentClockSpeed FROM Win32_Processor")
         Dim tmpCPUSpeed As String = Nothing
-        For Each objMgmt In objPR.Get
+        Dim CPUResults As ManagementObjectCollection = objPR.Get
+        For Each objMgmt In CPUResults
             tmpCPUSpeed = objMgmt("CurrentClockSpeed").ToString
         Next
+        CPUResults.Dispose()
+        objPR.Dispose()
         value_cpu_clk.Text = tmpCPUSpeed & " MHz"
         Return False
     End Function
@@ -391,7 +394,8 @@ Public Class MainWindow
         Dim tmpVirtualMemory As String = Nothing
         Dim tmpVirtualMemoryF As String = Nothing
         Dim tmpVirtualMemoryU As String = Nothing
-        For Each objMgmt In objOS.Get
+        Dim MemoryResults As ManagementObjectCollection = objOS.Get
+        For Each objMgmt In MemoryResults
             ' Values are kilobytes held as strings. The subtraction and the multiplications below
             ' rely on implicit numeric conversion.
             tmpPhysicalMemory = objMgmt("TotalVisibleMemorySize")
@@ -401,6 +405,8 @@ Public Class MainWindow
             tmpVirtualMemoryF = objMgmt("FreeVirtualMemory")
             tmpVirtualMemoryU = tmpVirtualMemory - tmpVirtualMemoryF
         Next
+        MemoryResults.Dispose()
+        objOS.Dispose()
         ' Kilobytes × 1024 gives bytes, and StatByteConv with prefix 2 reports whole megabytes.
         ' Example: 8,388,608 KB shows as "8192 MB".
         value_mem_phy.Text = _
@@ -557,7 +563,8 @@ Public Class MainWindow
             TmpTraffUp(IterateList) = TraffUpArray(IterateList - 1)
         Next
 
-        For Each objMgmt In ObjQuery.Get
+        Dim TraffResults As ManagementObjectCollection = ObjQuery.Get
+        For Each objMgmt In TraffResults
             ' CurrentBandwidth is in bits per second, so /8 gives bytes per second for the usage
             ' percentage. Zero is replaced by 1 so the division below stays defined. Example:
             ' 100,000,000 bps gives 12,500,000 B/s.
@@ -585,6 +592,8 @@ Public Class MainWindow
                 TmpTraffUp(0) = objMgmt("BytesSentPersec")
             End If
         Next
+        TraffResults.Dispose()
+        ObjQuery.Dispose()
 
         ' After a reset every slot holds the current counter, so the first differences are zero
         ' instead of the whole cumulative counter.
@@ -1018,6 +1027,9 @@ Public Class MainWindow
             End If
         End If
 
+        GraphBackground.Dispose()
+        ResetFont.Dispose()
+        If pb_traffgraph.Image IsNot Nothing Then pb_traffgraph.Image.Dispose()
         pb_traffgraph.Image = TmpGraphImage
         Return False
     End Function

@@ -16,13 +16,23 @@ Namespace System.Management
 
     Public Class ManagementObjectCollection
         Inherits List(Of ManagementObject)
+        Implements IDisposable
+
+        ' Nothing to release: the objects are read whole from files at Get.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementObjectSearcher
+        Implements IDisposable
         Private ReadOnly Query As String
 
         Public Sub New(ByVal queryString As String)
             Query = queryString
+        End Sub
+
+        ' Nothing to release: the searcher holds only its query text.
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
 
         ' SELECT * | <property> FROM <class> [WHERE Name = '<text>'], with \\ and \' escapes.
