@@ -1398,7 +1398,7 @@ Public Class MainWindow
 
 #Region " BTN | Reload interface list "
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_int_reload.Click
+    Private Sub bt_int_reload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_int_reload.Click
         ' Setting SelectedIndex below runs the interface handler, which resets the graph. The
         ' selection always returns to the first adapter.
         cb_interface.Items.Clear()
