@@ -292,15 +292,15 @@ Public Class MainWindow
         value_cpu_max.Text = tmpCPUMaxSpeed & " MHz"
         value_cpu_clk.Text = tmpCPUSpeed & " MHz"
 
-        Dim tmpOSManufacturer As String = Nothing
-        Dim tmpOSMajorVersion As String = Nothing
+        Dim tmpOSCaption As String = Nothing
+        Dim tmpOSSPMajorVersion As String = Nothing
         Dim tmpOSVersion As String = Nothing
         Dim tmpOSVersionC() As String = Nothing
         Dim tmpOSArchitecture As String = Nothing
 
         For Each objMgmt In objOS.Get
-            tmpOSManufacturer = objMgmt("Caption").ToString
-            tmpOSMajorVersion = objMgmt("ServicePackMajorVersion").ToString
+            tmpOSCaption = objMgmt("Caption").ToString
+            tmpOSSPMajorVersion = objMgmt("ServicePackMajorVersion").ToString
             tmpOSVersion = objMgmt("Version").ToString
             tmpOSVersionC = Split(tmpOSVersion, ".")
             ' Guarantees indices 0 to 2 even for a short version string. Example: "6.1.7601" gives
@@ -317,16 +317,16 @@ Public Class MainWindow
             End If
         Next
 
-        value_os_edit.Text = StringNormalize(tmpOSManufacturer)
+        value_os_edit.Text = StringNormalize(tmpOSCaption)
         value_os_arch.Text = tmpOSArchitecture
 
-        ' tmpOSMajorVersion is a string, and the comparison converts it to a number.
+        ' tmpOSSPMajorVersion is a string, and the comparison converts it to a number.
         ' SPNotInstalled lets the language handler rewrite the localized "not installed" text.
-        If tmpOSMajorVersion = 0 Then
+        If tmpOSSPMajorVersion = 0 Then
             SPNotInstalled = True
             value_os_sp.Text = str_nosvp
         Else
-            value_os_sp.Text = tmpOSMajorVersion
+            value_os_sp.Text = tmpOSSPMajorVersion
         End If
 
         Dim tmpLocalTime As String = Nothing
@@ -634,9 +634,9 @@ Public Class MainWindow
             ' Usage = (download + upload bytes per second) / link bytes per second × 100, capped
             ' at 100. The Integer assignment rounds to a whole percent. Example: 1,250,000 B/s on
             ' a 12,500,000 B/s link gives 10 %.
-            Dim CumulativePackets As Double = ((TmpTraffDown(0) - TmpTraffDown(1)) + _
+            Dim CumulativeBytesPersec As Double = ((TmpTraffDown(0) - TmpTraffDown(1)) + _
                 (TmpTraffUp(0) - TmpTraffUp(1))) / (RefreshInterval(SelectedRefresh))
-            TmpTraffUsage = Math.Abs(CumulativePackets / MaxRelativeBandwidth * 100)
+            TmpTraffUsage = Math.Abs(CumulativeBytesPersec / MaxRelativeBandwidth * 100)
             If TmpTraffUsage > 100 Then
                 TmpTraffUsage = 100
             End If
@@ -664,8 +664,8 @@ Public Class MainWindow
             StartVLineX, GraphAxisYBegin, IterateSquare As Integer
         Dim GraphScratch As Boolean = False
         Dim GraphResetIndex As Integer = 0
-        Dim ResetFont As New Font("Arial", 8)
-        Dim ResetLine(1) As Point
+        Dim GraphFont As New Font("Arial", 8)
+        Dim LegendLine(1) As Point
 
         Dim TempTraffDownBytePeak(2) As Double
         Dim TempTraffUpBytePeak(2) As Double
@@ -827,7 +827,7 @@ Public Class MainWindow
 
         If GraphScratch Then
             GraphBackground.DrawString("RESET #" & GraphResetIndex.ToString, _
-                ResetFont, Brushes.DimGray, 210, 23)
+                GraphFont, Brushes.DimGray, 210, 23)
         End If
 
         '----------------------------------------------------------------
@@ -866,12 +866,12 @@ Public Class MainWindow
                 GraphBackground.DrawString(str_gpeak & ": " & _
                     TempTraffUpBytePeak(0).ToString & " " & _
                     PrefixTable(TempTraffUpBytePeak(1)).ToString & _
-                    str_byte & "/s", ResetFont, Brushes.DarkRed, 290, 23)
+                    str_byte & "/s", GraphFont, Brushes.DarkRed, 290, 23)
             Else
                 GraphBackground.DrawString(str_gpeak & ": " & _
                     TempTraffUpBytePeak(0).ToString & " " & _
                     PrefixTable(TempTraffUpBytePeak(1)).ToString & _
-                    str_byte & "/s", ResetFont, Brushes.DarkRed, 290, 8)
+                    str_byte & "/s", GraphFont, Brushes.DarkRed, 290, 8)
             End If
         End If
 
@@ -903,7 +903,7 @@ Public Class MainWindow
             GraphBackground.DrawString(str_gpeak & ": " & _
                 TempTraffDownBytePeak(0).ToString & " " & _
                 PrefixTable(TempTraffDownBytePeak(1)).ToString & _
-                str_byte & "/s", ResetFont, Brushes.DarkGreen, 290, 8)
+                str_byte & "/s", GraphFont, Brushes.DarkGreen, 290, 8)
         End If
 
         '----------------------------------------------------------------
@@ -911,7 +911,7 @@ Public Class MainWindow
         Dim TempTraffBitPeakDownRelPos(1) As Point
         Dim TempTraffBitPeakUpRelPos(1) As Point
         Dim TempTraffBitBarUpByte(2) As Double
-        Dim TraffUsageNext(2) As Double
+        Dim TempTraffBitBarUpByteNext(2) As Double
 
         If CheckedUpGraph Then
             CurrentXBar = 6
@@ -921,7 +921,7 @@ Public Class MainWindow
             For CurrentYBar = 0 To TraffResolution - 4
                 TempTraffBitBarUpByte = DynByteConv _
                     (TmpTraffBitBarUp(TraffResolution - (CurrentYBar + 3)), 2)
-                TraffUsageNext = DynByteConv _
+                TempTraffBitBarUpByteNext = DynByteConv _
                     (TmpTraffBitBarUp(TraffResolution - (CurrentYBar + 4)), 2)
                 TempTraffBitPeakUpRelPos(0).X = CurrentXBar - 1 - 10
                 TempTraffBitPeakUpRelPos(0).Y = _
@@ -933,7 +933,7 @@ Public Class MainWindow
                     CurrentXBar + System.Math.Round(GraphDimension(0) / (TraffResolution - 2)) + 1 - 11
                 TempTraffBitPeakUpRelPos(1).Y = _
                     GraphDimension(1) - System.Math.Round( _
-                        (TraffUsageNext(0) * 1000 ^ TraffUsageNext(1) / _
+                        (TempTraffBitBarUpByteNext(0) * 1000 ^ TempTraffBitBarUpByteNext(1) / _
                         (TempTraffBitRangeC * 1000 ^ TempTraffBitRangeE) * _
                         (GraphDimension(1) - StartVLineX))) - 5
                 GraphBackground.DrawLines(System.Drawing.Pens.Red, _
@@ -982,53 +982,53 @@ Public Class MainWindow
         GraphBackground.DrawString(str_gamp & ": " & TempTraffBitRangeC.ToString _
             & " " & PrefixTable(TempTraffBitRangeE) & str_byte & " / " & str_gtime & ": " _
             & CStr((TraffResolution - 3) * RefreshInterval(SelectedRefresh)) _
-            & " " & str_gsec, ResetFont, Brushes.DeepSkyBlue, 10, 8)
+            & " " & str_gsec, GraphFont, Brushes.DeepSkyBlue, 10, 8)
 
         If CheckedUpGraph And GraphVisible Then
-            ResetLine(0).X = 10
-            ResetLine(0).Y = 30
-            ResetLine(1).X = 25
-            ResetLine(1).Y = 30
+            LegendLine(0).X = 10
+            LegendLine(0).Y = 30
+            LegendLine(1).X = 25
+            LegendLine(1).Y = 30
             GraphBackground.DrawLines(System.Drawing.Pens.Red, _
-                ResetLine)
-            GraphBackground.DrawString(str_gup, ResetFont, _
+                LegendLine)
+            GraphBackground.DrawString(str_gup, GraphFont, _
                 Brushes.Red, 30, 23)
         End If
 
         If GraphVisible AndAlso CheckedDownGraph Then
             If CheckedUpGraph Then
-                ResetLine(0).X = 100
-                ResetLine(0).Y = 30
-                ResetLine(1).X = 115
-                ResetLine(1).Y = 30
+                LegendLine(0).X = 100
+                LegendLine(0).Y = 30
+                LegendLine(1).X = 115
+                LegendLine(1).Y = 30
                 GraphBackground.DrawLines(System.Drawing.Pens.Lime, _
-                    ResetLine)
+                    LegendLine)
                 GraphBackground.DrawString(str_gdown, _
-                    ResetFont, Brushes.Lime, 120, 23)
+                    GraphFont, Brushes.Lime, 120, 23)
             Else
-                ResetLine(0).X = 10
-                ResetLine(0).Y = 30
-                ResetLine(1).X = 25
-                ResetLine(1).Y = 30
+                LegendLine(0).X = 10
+                LegendLine(0).Y = 30
+                LegendLine(1).X = 25
+                LegendLine(1).Y = 30
                 GraphBackground.DrawLines(System.Drawing.Pens.Lime, _
-                    ResetLine)
+                    LegendLine)
                 GraphBackground.DrawString(str_gdown, _
-                    ResetFont, Brushes.Lime, 30, 23)
+                    GraphFont, Brushes.Lime, 30, 23)
             End If
         End If
 
         If CheckedDownGraph = False And CheckedUpGraph = False Then
-            GraphBackground.DrawString(str_gnone, ResetFont, _
+            GraphBackground.DrawString(str_gnone, GraphFont, _
                 Brushes.Gray, 10, 23)
         Else
             If GraphVisible = False Then
-                GraphBackground.DrawString(str_gnotr, ResetFont, _
+                GraphBackground.DrawString(str_gnotr, GraphFont, _
                     Brushes.Gray, 10, 23)
             End If
         End If
 
         GraphBackground.Dispose()
-        ResetFont.Dispose()
+        GraphFont.Dispose()
         If pb_traffgraph.Image IsNot Nothing Then pb_traffgraph.Image.Dispose()
         pb_traffgraph.Image = TmpGraphImage
         Return False
