@@ -146,14 +146,6 @@ Public Class MainWindow
         End If
         cb_nic_upload.Checked = CheckedUpGraph
 
-        Dim tmpCheckedUpGraph2 As String = regPath.GetValue("GraphVisibleUpload")
-        If tmpCheckedUpGraph2 Is Nothing Or Convert.ToInt32(tmpCheckedUpGraph2) <> 0 Then
-            CheckedUpGraph = True
-        Else
-            CheckedUpGraph = False
-        End If
-        cb_nic_upload.Checked = CheckedUpGraph
-
         Dim tmpCheckedTopMost As String = regPath.GetValue("EnableTopMost")
         ' Missing or zero means off. Any nonzero value turns it on.
         If tmpCheckedTopMost Is Nothing Or Convert.ToInt32(tmpCheckedTopMost) = 0 Then
@@ -257,7 +249,6 @@ Public Class MainWindow
 
         Dim tmpCSManufacturer As String = Nothing
         Dim tmpCSModel As String = Nothing
-        Dim tmpCSHostname As String = Nothing
         Dim cpuCount As Integer = 0
 
         For Each objMgmt In objCS.Get
@@ -438,7 +429,7 @@ Public Class MainWindow
         UptimeSeconds = UptimeSeconds - (tmpHours * 3600)
         Dim tmpMins As Integer = Int(UptimeSeconds / 60)
         UptimeSeconds = UptimeSeconds - (tmpMins * 60)
-        Dim tmpSeconds As Integer = Int(UptimeSeconds)
+        Dim tmpSeconds As Integer = UptimeSeconds
         tmpUptime = str_upt & ": " & tmpDays.ToString & " " & str_uday & _
             ", " & tmpHours.ToString & " " & str_uhour & _
             ", " & tmpMins.ToString & " " & str_umin & " " & str_and & _
@@ -658,7 +649,7 @@ Public Class MainWindow
         Dim TmpTraffBitBarDown(TraffResolution) As Integer
         Dim TmpTraffBitBarUp(TraffResolution) As Integer
         Dim TmpTraffBitPeak, CurrentXBar, CurrentYBar As Integer
-        Dim TmpGraphImage As New Bitmap(400, 200, _
+        Dim TmpGraphImage As New Bitmap(GraphDimension(0), GraphDimension(1), _
             Imaging.PixelFormat.Format24bppRgb)
         Dim TmpTraffBitPeakDown, TmpTraffBitPeakUp, _
             StartVLineX, GraphAxisYBegin, IterateSquare As Integer
@@ -757,8 +748,6 @@ Public Class MainWindow
         ' remaining 150 px.
         StartVLineX = GraphDimension(1) * 0.25
         Dim GridLine(1) As Point
-        Dim HGridMultiplier As Integer = 1
-        Dim TraffUsagePeak As Double = TmpTraffBitPeak
         Dim TraffUsageGrid As Integer
         If TmpTraffBitPeak = 0 Or GridReset Then
             TraffUsageGrid = 0
@@ -852,9 +841,9 @@ Public Class MainWindow
             ' Draws 26 dashes 8 px long (400 / 50) every 16 px. The download dashes start 8 px
             ' later, so the two lines interleave where they overlap.
             For IterateGridSquare = 0 To 25
-                GridLine(0).X = 0 + IterateSquare
+                GridLine(0).X = IterateSquare
                 GridLine(0).Y = GraphBytePeakUpPos - 1
-                GridLine(1).X = 0 + (IterateSquare + System.Math.Round(GraphDimension(0) / 50))
+                GridLine(1).X = IterateSquare + System.Math.Round(GraphDimension(0) / 50)
                 GridLine(1).Y = GraphBytePeakUpPos - 1
                 GraphBackground.DrawLines _
                     (System.Drawing.Pens.DarkRed, GridLine)
@@ -865,12 +854,12 @@ Public Class MainWindow
             If CheckedDownGraph Then
                 GraphBackground.DrawString(str_gpeak & ": " & _
                     TempTraffUpBytePeak(0).ToString & " " & _
-                    PrefixTable(TempTraffUpBytePeak(1)).ToString & _
+                    PrefixTable(TempTraffUpBytePeak(1)) & _
                     str_byte & "/s", GraphFont, Brushes.DarkRed, 290, 23)
             Else
                 GraphBackground.DrawString(str_gpeak & ": " & _
                     TempTraffUpBytePeak(0).ToString & " " & _
-                    PrefixTable(TempTraffUpBytePeak(1)).ToString & _
+                    PrefixTable(TempTraffUpBytePeak(1)) & _
                     str_byte & "/s", GraphFont, Brushes.DarkRed, 290, 8)
             End If
         End If
@@ -891,10 +880,10 @@ Public Class MainWindow
         If CheckedDownGraph Then
             IterateSquare = System.Math.Round(GraphDimension(0) / 50)
             For IterateGridSquare = 0 To 25
-                GridLine(0).X = 0 + IterateSquare
+                GridLine(0).X = IterateSquare
                 GridLine(0).Y = GraphBytePeakDownPos - 1
-                GridLine(1).X = 0 + (IterateSquare + _
-                    System.Math.Round(GraphDimension(0) / 50))
+                GridLine(1).X = IterateSquare + _
+                    System.Math.Round(GraphDimension(0) / 50)
                 GridLine(1).Y = GraphBytePeakDownPos - 1
                 GraphBackground.DrawLines _
                     (System.Drawing.Pens.Green, GridLine)
@@ -902,7 +891,7 @@ Public Class MainWindow
             Next
             GraphBackground.DrawString(str_gpeak & ": " & _
                 TempTraffDownBytePeak(0).ToString & " " & _
-                PrefixTable(TempTraffDownBytePeak(1)).ToString & _
+                PrefixTable(TempTraffDownBytePeak(1)) & _
                 str_byte & "/s", GraphFont, Brushes.DarkGreen, 290, 8)
         End If
 
@@ -975,9 +964,6 @@ Public Class MainWindow
 
         '----------------------------------------------------------------
 
-        Dim TempTraffBaseRange(2) As Double
-
-        TempTraffBaseRange = DynByteConv(TmpTraffBitPeak, 2)
         ' The time span is 20 × interval seconds. Example: at 3 s it shows 60 seconds.
         GraphBackground.DrawString(str_gamp & ": " & TempTraffBitRangeC.ToString _
             & " " & PrefixTable(TempTraffBitRangeE) & str_byte & " / " & str_gtime & ": " _
