@@ -3,7 +3,7 @@ Public Class JobTests
     Inherits WindowTest
 
     <Fact>
-    Public Sub J1_StartShowsTheSystemData()
+    Public Sub StartShowsTheSystemData()
         Dim w As MainWindow = Open()
         Assert.Equal("Test Vendor", w.value_base_manuf.Text)
         Assert.Equal("ModelX", w.value_base_model.Text)
@@ -20,7 +20,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_LiveValuesEverySecond()
+    Public Sub LiveValuesEverySecond()
         Dim w As MainWindow = Open()
         Write("sys/devices/system/cpu/cpu2/cpufreq/scaling_cur_freq", "1400000")
         Tick(w)
@@ -35,7 +35,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_InterfaceListAndTrafficFigures()
+    Public Sub InterfaceListAndTrafficFigures()
         Dim w As MainWindow = Open()
         Assert.Equal({"eth0", "lo"}, w.cb_interface.Items.Cast(Of String)())
         Assert.Equal("eth0", w.cb_interface.Text)
@@ -53,7 +53,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_TrafficGraph()
+    Public Sub TrafficGraph()
         Dim w As MainWindow = Open()
         Assert.Equal(New Size(400, 200), w.pb_traffgraph.Image.Size)
         Assert.True(Shows(w, "No traffic on the selected interface.", Color.Gray, 10, 23))
@@ -71,7 +71,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_ShowOrHideTheGraphs()
+    Public Sub ShowOrHideTheGraphs()
         Dim w As MainWindow = Open()
         Counters(1000 + 307200, 2000 + 153600)
         w.cb_nic_download.Checked = False
@@ -91,7 +91,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_UpdateInterval()
+    Public Sub UpdateInterval()
         Dim w As MainWindow = Open()
         Assert.Equal({"1 s", "2 s", "3 s", "4 s", "5 s", "10 s"}, w.cb_nic_refresh.Items.Cast(Of String)())
         Dim before As Image = w.pb_traffgraph.Image
@@ -110,7 +110,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_ReloadTheInterfaceList()
+    Public Sub ReloadTheInterfaceList()
         Dim w As MainWindow = Open()
         w.cb_interface.SelectedIndex = 1
         Tick(w, 6)
@@ -124,7 +124,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J8_ClearTheGraph()
+    Public Sub ClearTheGraph()
         Dim w As MainWindow = Open()
         Counters(1000 + 307200, 2000 + 153600)
         Tick(w, 3)
@@ -137,7 +137,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J9_Language()
+    Public Sub Language()
         Dim w As MainWindow = Open()
         w.cb_lang.SelectedIndex = 1
         Assert.Equal("SINMx86 - Rendszerinformációk és hálózatfigyelés, Verziószám 1.0.0 (Build 0)", w.Text)
@@ -158,7 +158,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J10_AlwaysOnTop()
+    Public Sub AlwaysOnTop()
         Dim w As MainWindow = Open()
         Assert.False(w.TopMost)
         w.sl_top.PerformClick()
@@ -168,7 +168,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_ExitWithOrWithoutConfirmation()
+    Public Sub ExitWithOrWithoutConfirmation()
         Dim w As MainWindow = Open()
         Dim asked As List(Of String) = Answer("No")
         w.bt_exit.PerformClick()
@@ -188,7 +188,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_SettingsKeptBetweenRuns()
+    Public Sub SettingsKeptBetweenRuns()
         Dim w As MainWindow = Open()
         w.cb_lang.SelectedIndex = 1
         w.cb_nic_refresh.SelectedIndex = 4
@@ -209,7 +209,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J14_TrayIcon()
+    Public Sub TrayIcon()
         Dim w As MainWindow = Open()
         Dim raise = Sub(name As String, button As MouseButtons) GetType(NotifyIcon).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance) _
             .Invoke(w.NotifyIcon, {New MouseEventArgs(button, 2, 0, 0, 0)})
